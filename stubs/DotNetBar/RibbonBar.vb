@@ -54,6 +54,12 @@ Namespace DevComponents.DotNetBar
             mFlow.Bounds = New Rectangle(New Point(Border, Border), mFlow.GetPreferredSize(System.Drawing.Size.Empty))
             If AutoSize Then Me.Size = GetPreferredSize(System.Drawing.Size.Empty)
         End Sub
+
+        ' Handlers of VisibleChanged read the size, so an auto-sized bar fits its items first.
+        Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+            If AutoSize Then RecalcLayout()
+            MyBase.OnVisibleChanged(e)
+        End Sub
     End Class
 
 End Namespace
