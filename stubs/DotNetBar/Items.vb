@@ -367,8 +367,8 @@ Namespace DevComponents.DotNetBar
             End Get
             Set(value As System.Drawing.Size)
                 mFixedSize = value
-                mButton.AutoSize = value.IsEmpty
-                If Not value.IsEmpty Then mButton.Size = value
+                ' Plain buttons need more room for their text, so it is the least size.
+                mButton.MinimumSize = value
             End Set
         End Property
 

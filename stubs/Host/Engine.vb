@@ -202,12 +202,10 @@ Namespace QuavoFen.IQL.Engine
     ''' <summary>One undo entry: a copy of the pixels and a description.</summary>
     Public Class McUndoEntry
         Public ReadOnly Property Image As McImage
-        Public ReadOnly Property Flags As Integer
         Public ReadOnly Property Description As String
 
-        Friend Sub New(image As McImage, flags As Integer, description As String)
+        Friend Sub New(image As McImage, description As String)
             Me.Image = image
-            Me.Flags = flags
             Me.Description = description
         End Sub
     End Class
@@ -216,27 +214,8 @@ Namespace QuavoFen.IQL.Engine
         Private ReadOnly m_entries As New List(Of McUndoEntry)
 
         Public Sub Push(image As McImage, flags As Integer, Optional a As Object = Nothing, Optional b As Object = Nothing, Optional description As String = "")
-            m_entries.Add(New McUndoEntry(image.Duplicate(), flags, description))
+            m_entries.Add(New McUndoEntry(image.Duplicate(), description))
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return m_entries.Count
-            End Get
-        End Property
-
-        ''' <summary>Entry by index, 0 the oldest.</summary>
-        Default Public ReadOnly Property Item(index As Integer) As McUndoEntry
-            Get
-                Return m_entries(index)
-            End Get
-        End Property
-
-        Public ReadOnly Property Description(index As Integer) As String
-            Get
-                Return m_entries(index).Description
-            End Get
-        End Property
 
         ''' <summary>The last entry pushed, or Nothing.</summary>
         Public ReadOnly Property Top As McUndoEntry

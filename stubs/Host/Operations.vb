@@ -52,64 +52,41 @@ Namespace QuavoFen.IQL.Operations
             Return m_image
         End Function
 
-        Public Function Add(image As McImage) As McImage
-            Return Run(Function(a, b) a + b, image)
-        End Function
-        Public Function Add(n As Double) As McImage
-            Return Run(Function(a, b) a + b, n)
+        ' Each operand is a second McImage or a number.
+        Public Function Add(operand As Object) As McImage
+            Return Run(Function(a, b) a + b, operand)
         End Function
 
-        Public Function Subtract(image As McImage, Optional offset As Double = 0) As McImage
-            Return Run(Function(a, b) a - b + offset, image)
-        End Function
-        Public Function Subtract(n As Double) As McImage
-            Return Run(Function(a, b) a - b, n)
+        Public Function Subtract(operand As Object, Optional offset As Double = 0) As McImage
+            Return Run(Function(a, b) a - b + offset, operand)
         End Function
 
-        Public Function Multiply(image As McImage, Optional scale As Double = 1) As McImage
-            Return Run(Function(a, b) a * b * scale, image)
-        End Function
-        Public Function Multiply(n As Double) As McImage
-            Return Run(Function(a, b) a * b, n)
+        Public Function Multiply(operand As Object, Optional scale As Double = 1) As McImage
+            Return Run(Function(a, b) a * b * scale, operand)
         End Function
 
-        Public Function Divide(image As McImage, Optional scale As Double = 1) As McImage
-            Return Run(Function(a, b) a / b * scale, image)
-        End Function
-        Public Function Divide(n As Double) As McImage
-            Return Run(Function(a, b) a / b, n)
+        Public Function Divide(operand As Object, Optional scale As Double = 1) As McImage
+            Return Run(Function(a, b) a / b * scale, operand)
         End Function
 
-        Public Function Difference(image As McImage) As McImage
-            Return Run(Function(a, b) Math.Abs(a - b), image)
-        End Function
-        Public Function Difference(n As Double) As McImage
-            Return Run(Function(a, b) Math.Abs(a - b), n)
+        Public Function Difference(operand As Object) As McImage
+            Return Run(Function(a, b) Math.Abs(a - b), operand)
         End Function
 
-        Public Function Minimum(image As McImage) As McImage
-            Return Run(Function(a, b) Math.Min(a, b), image)
-        End Function
-        Public Function Minimum(n As Double) As McImage
-            Return Run(Function(a, b) Math.Min(a, b), n)
+        Public Function Minimum(operand As Object) As McImage
+            Return Run(Function(a, b) Math.Min(a, b), operand)
         End Function
 
-        Public Function Maximum(image As McImage) As McImage
-            Return Run(Function(a, b) Math.Max(a, b), image)
-        End Function
-        Public Function Maximum(n As Double) As McImage
-            Return Run(Function(a, b) Math.Max(a, b), n)
+        Public Function Maximum(operand As Object) As McImage
+            Return Run(Function(a, b) Math.Max(a, b), operand)
         End Function
 
         Public Function [Set](n As Double) As McImage
             Return Run(Function(a, b) b, n)
         End Function
 
-        Public Function Average(image As McImage) As McImage
-            Return Run(Function(a, b) (a + b) / 2, image)
-        End Function
-        Public Function Average(n As Double) As McImage
-            Return Run(Function(a, b) (a + b) / 2, n)
+        Public Function Average(operand As Object) As McImage
+            Return Run(Function(a, b) (a + b) / 2, operand)
         End Function
 
         ''' <summary>Type maximum minus A: 255 on 8-bit images, the largest pixel on float images.</summary>
@@ -134,47 +111,29 @@ Namespace QuavoFen.IQL.Operations
             Return Run(Function(a, b) a * a, 0.0)
         End Function
 
-        Public Function Power(image As McImage) As McImage
-            Return Run(Function(a, b) Math.Pow(a, b), image)
-        End Function
-        Public Function Power(n As Double) As McImage
-            Return Run(Function(a, b) Math.Pow(a, b), n)
+        Public Function Power(operand As Object) As McImage
+            Return Run(Function(a, b) Math.Pow(a, b), operand)
         End Function
 
         ' Bitwise operations work on the 8 bits of integer images.
-        Public Function [And](image As McImage) As McImage
-            Return Run(Function(a, b) Bits(a) And Bits(b) And 255, image, True)
-        End Function
-        Public Function [And](n As Double) As McImage
-            Return Run(Function(a, b) Bits(a) And Bits(b) And 255, n, True)
+        Public Function [And](operand As Object) As McImage
+            Return Run(Function(a, b) Bits(a) And Bits(b) And 255, operand, True)
         End Function
 
-        Public Function [Or](image As McImage) As McImage
-            Return Run(Function(a, b) (Bits(a) Or Bits(b)) And 255, image, True)
-        End Function
-        Public Function [Or](n As Double) As McImage
-            Return Run(Function(a, b) (Bits(a) Or Bits(b)) And 255, n, True)
+        Public Function [Or](operand As Object) As McImage
+            Return Run(Function(a, b) (Bits(a) Or Bits(b)) And 255, operand, True)
         End Function
 
-        Public Function Nand(image As McImage) As McImage
-            Return Run(Function(a, b) (Not (Bits(a) And Bits(b))) And 255, image, True)
-        End Function
-        Public Function Nand(n As Double) As McImage
-            Return Run(Function(a, b) (Not (Bits(a) And Bits(b))) And 255, n, True)
+        Public Function Nand(operand As Object) As McImage
+            Return Run(Function(a, b) (Not (Bits(a) And Bits(b))) And 255, operand, True)
         End Function
 
-        Public Function [Xor](image As McImage) As McImage
-            Return Run(Function(a, b) (Bits(a) Xor Bits(b)) And 255, image, True)
-        End Function
-        Public Function [Xor](n As Double) As McImage
-            Return Run(Function(a, b) (Bits(a) Xor Bits(b)) And 255, n, True)
+        Public Function [Xor](operand As Object) As McImage
+            Return Run(Function(a, b) (Bits(a) Xor Bits(b)) And 255, operand, True)
         End Function
 
-        Public Function Nor(image As McImage) As McImage
-            Return Run(Function(a, b) (Not (Bits(a) Or Bits(b))) And 255, image, True)
-        End Function
-        Public Function Nor(n As Double) As McImage
-            Return Run(Function(a, b) (Not (Bits(a) Or Bits(b))) And 255, n, True)
+        Public Function Nor(operand As Object) As McImage
+            Return Run(Function(a, b) (Not (Bits(a) Or Bits(b))) And 255, operand, True)
         End Function
 
         Public Function [Not]() As McImage
