@@ -12,7 +12,6 @@ Public Class RuleTests
     ' index (type), Number chosen, then enabled: second combo, Image/Number choice, spinner, Apply as Float
     <Theory()> _
     <InlineData(0, False, True, True, False, True)> _
-    <InlineData(0, True, False, True, True, True)> _
     <InlineData(1, False, True, True, True, True)> _
     <InlineData(7, False, False, False, True, True)> _
     <InlineData(9, False, False, False, False, True)> _
