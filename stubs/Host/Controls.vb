@@ -1,7 +1,6 @@
 ' Stand-in for the host application, written only for this add-in: shared controls and helpers.
 Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
-Imports System.Text.RegularExpressions
 Imports QuavoFen.IQL.Application
 Imports QuavoFen.IQL.Engine
 
@@ -151,9 +150,8 @@ Namespace QuavoFen.Controls.Common.Vb
 
         Private Shared Sub AddItemTooltips(item As DevComponents.DotNetBar.BaseItem, footer As String)
             If SuperTooltip.GetSuperTooltip(item) Is Nothing Then
-                Dim header As String = Regex.Replace(If(item.Text, ""), "<[^>]*>", "").Trim()
-                If header = "" Then header = item.Name
-                AddSuperTooltip(item, header, Nothing, "", footer)
+                ' The tooltip removes markup when it shows the header.
+                AddSuperTooltip(item, If(String.IsNullOrEmpty(item.Text), item.Name, item.Text), Nothing, "", footer)
             End If
             For Each subItem As DevComponents.DotNetBar.BaseItem In item.SubItems
                 AddItemTooltips(subItem, footer)
