@@ -80,6 +80,8 @@ Namespace DevComponents.DotNetBar
         Public Event Click(sender As Object, e As EventArgs)
         ' Raised when the mouse rests on the item; SuperTooltip listens.
         Friend Event Hover(item As BaseItem)
+        ' Raised when the mouse leaves one of the item's tip controls.
+        Friend Event Unhover(item As BaseItem)
 
         Friend Sub New()
         End Sub
@@ -185,6 +187,7 @@ Namespace DevComponents.DotNetBar
         Friend Sub SetItemControl(ctl As Control)
             For Each c As Control In TipControls()
                 RemoveHandler c.MouseHover, AddressOf OnMouseHover
+                RemoveHandler c.MouseLeave, AddressOf OnMouseLeave
             Next
             mControl = ctl
             If OwnsControl Then
@@ -195,12 +198,17 @@ Namespace DevComponents.DotNetBar
             End If
             For Each c As Control In TipControls()
                 AddHandler c.MouseHover, AddressOf OnMouseHover
+                AddHandler c.MouseLeave, AddressOf OnMouseLeave
             Next
             If Owner IsNot Nothing Then Owner.Sync()
         End Sub
 
         Private Sub OnMouseHover(sender As Object, e As EventArgs)
             RaiseEvent Hover(Me)
+        End Sub
+
+        Private Sub OnMouseLeave(sender As Object, e As EventArgs)
+            RaiseEvent Unhover(Me)
         End Sub
 
         Friend Sub RaiseClick()

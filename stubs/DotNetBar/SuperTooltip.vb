@@ -54,8 +54,14 @@ Namespace DevComponents.DotNetBar
             If item Is Nothing Then Return
             Dim bi As BaseItem = TryCast(item, BaseItem)
             If bi IsNot Nothing Then
-                If mInfos.ContainsKey(item) Then RemoveHandler bi.Hover, AddressOf OnHover
-                If info IsNot Nothing Then AddHandler bi.Hover, AddressOf OnHover
+                If mInfos.ContainsKey(item) Then
+                    RemoveHandler bi.Hover, AddressOf OnHover
+                    RemoveHandler bi.Unhover, AddressOf OnUnhover
+                End If
+                If info IsNot Nothing Then
+                    AddHandler bi.Hover, AddressOf OnHover
+                    AddHandler bi.Unhover, AddressOf OnUnhover
+                End If
             End If
             If info Is Nothing Then
                 mInfos.Remove(item)
@@ -79,7 +85,9 @@ Namespace DevComponents.DotNetBar
             ShownText = String.Join(vbCrLf, parts)
             Dim bi As BaseItem = TryCast(item, BaseItem)
             If bi Is Nothing OrElse bi.ItemControl Is Nothing OrElse ShownText.Length = 0 Then Return
-            If mTip Is Nothing Then mTip = New ToolTip
+            ' A new tip window each time, so it opens above a popup shown again since the last one.
+            If mTip IsNot Nothing Then mTip.Dispose()
+            mTip = New ToolTip
             Try
                 mTip.Show(ShownText, bi.ItemControl, 0, bi.ItemControl.Height + 2, 5000)
             Catch ex As Exception
@@ -89,6 +97,10 @@ Namespace DevComponents.DotNetBar
 
         Private Sub OnHover(item As BaseItem)
             ShowTooltip(item)
+        End Sub
+
+        Private Sub OnUnhover(item As BaseItem)
+            If mTip IsNot Nothing Then mTip.Hide(item.ItemControl)
         End Sub
 
         Protected Overrides Sub Dispose(disposing As Boolean)

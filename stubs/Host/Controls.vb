@@ -33,12 +33,12 @@ Namespace QuavoFen.Controls.Common.Vb
 
         Private ReadOnly m_spin As New Spin()
 
-        ' Exposes the commit of typed text.
+        ' Exposes the commit of typed text; Mono can leave UserEdit unset after a one-key edit, so it is not asked.
         Private Class Spin
             Inherits NumericUpDown
 
             Friend Sub Commit()
-                If UserEdit Then ValidateEditText()
+                ValidateEditText()
             End Sub
         End Class
 
