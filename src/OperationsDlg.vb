@@ -146,6 +146,8 @@ Public Class OperationsDlg
                 LabelItemNumber.Text = My.Resources.sNumber
                 fpDecimals.Value = mOptions.Value
         End Select
+        ' In number mode the spinner holds Value, where ReadNumber stores it.
+        If Not mOptions.ImageElseNumber Then fpDecimals.Value = mOptions.Value
         m_IgnoreUpdate = False
     End Sub
 
@@ -330,6 +332,7 @@ Public Class OperationsDlg
         MySettings.Set("OperationsOffsetValue", mOptions.OffsetValue)
         MySettings.Set("OperationsScaleValue", mOptions.ScaleValue)
         MySettings.Set("OperationsValue", mOptions.Value)
+        MySettings.Set("OperationsImageElseNumber", mOptions.ImageElseNumber)
     End Sub
 
     Private Sub CheckBoxItemImage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxItemImage.Click

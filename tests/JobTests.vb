@@ -93,6 +93,7 @@ Public Class JobTests
         Dim result As McImage = Common.GetImageFromWindow(CType(Common.WindowsActivationStack()(0), QuavoFen.IQL.Application.McWindow))
         Assert.NotSame(a, result)
         Assert.Equal(New Double() {5, 245}, Pixels(result))
+        Assert.Equal(False, Settings.Get("OperationsImageElseNumber", True))
         Assert.Equal(New Double() {10, 250}, Pixels(a))
         Assert.Equal(3, Common.WindowsActivationStack().Count)
     End Sub

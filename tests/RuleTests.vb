@@ -55,13 +55,15 @@ Public Class RuleTests
 
     <Fact()> _
     Public Sub FirstOpen_RestoresTheSavedOperationAndOperand()
-        Settings.Set("OperationsIndex", 4)
+        Settings.Set("OperationsIndex", 1)
         Settings.Set("OperationsImageElseNumber", False)
+        Settings.Set("OperationsValue", 7)
         Dim dlg As QuavoFen.Addins.Operations.OperationsDlg = OpenPanel()
-        Assert.True(CType(dlg.ItemContainerOpButtons.SubItems(0).SubItems(4), DevComponents.DotNetBar.ButtonItem).Checked)
+        Assert.True(CType(dlg.ItemContainerOpButtons.SubItems(0).SubItems(1), DevComponents.DotNetBar.ButtonItem).Checked)
         Assert.False(CType(dlg.ItemContainerOpButtons.SubItems(0).SubItems(0), DevComponents.DotNetBar.ButtonItem).Checked)
         Assert.True(CType(Find("CheckBoxItemNumber"), RadioButton).Checked)
-        Assert.Equal("|Image1 - Number|", Find("LabelItemOperation").Text)
+        Assert.Equal("Image1 - Number", Find("LabelItemOperation").Text)
+        Assert.Equal(7.0, dlg.fpDecimals.Value)
     End Sub
 
 End Class

@@ -1,4 +1,5 @@
-' Stand-in for the host application, written only for this add-in: application, settings, windows.
+' Stand-in for the host application, written only for this add-in: application, settings (kept in a
+' text file beside the program), windows.
 Imports System.Drawing.Drawing2D
 Imports QuavoFen.IQL.Engine
 
@@ -8,6 +9,9 @@ Namespace QuavoFen.IQL.Application
         Private Shared ReadOnly s_app As New McApplication()
         Private ReadOnly m_settings As New Dictionary(Of String, McSettings)
         Private ReadOnly m_windows As New McWindows()
+        ' The settings file beside the program: one "section, name, key, value" line (tab-separated) per value.
+        Private ReadOnly m_settingsFile As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "settings.txt")
+        Private m_settingsRead As Boolean
 
         Private Sub New()
         End Sub
@@ -18,16 +22,35 @@ Namespace QuavoFen.IQL.Application
             End Get
         End Property
 
-        ''' <summary>The same settings object for the same section and name, kept in memory.</summary>
+        ''' <summary>The same settings object for the same section and name; the file is read on first use.</summary>
         Public Function Settings(section As String, name As String) As McSettings
-            Dim key As String = section & ChrW(0) & name
+            If Not m_settingsRead Then
+                m_settingsRead = True
+                If IO.File.Exists(m_settingsFile) Then
+                    For Each line As String In IO.File.ReadAllLines(m_settingsFile)
+                        Dim f As String() = line.Split(ControlChars.Tab)
+                        If f.Length = 4 Then Settings(f(0), f(1)).Load(f(2), f(3))
+                    Next
+                End If
+            End If
+            Dim key As String = section & ControlChars.Tab & name
             Dim s As McSettings = Nothing
             If Not m_settings.TryGetValue(key, s) Then
-                s = New McSettings()
+                s = New McSettings(AddressOf SaveSettings)
                 m_settings(key) = s
             End If
             Return s
         End Function
+
+        Private Sub SaveSettings()
+            Dim lines As New List(Of String)
+            For Each section As KeyValuePair(Of String, McSettings) In m_settings
+                For Each v As KeyValuePair(Of String, Object) In section.Value.Values
+                    lines.Add(section.Key & ControlChars.Tab & v.Key & ControlChars.Tab & Convert.ToString(v.Value, Globalization.CultureInfo.InvariantCulture))
+                Next
+            Next
+            IO.File.WriteAllLines(m_settingsFile, lines)
+        End Sub
 
         Public ReadOnly Property Windows As McWindows
             Get
@@ -37,16 +60,35 @@ Namespace QuavoFen.IQL.Application
     End Class
 
     Public Class McSettings
-        Private ReadOnly m_values As New Dictionary(Of String, Object)
+        Friend ReadOnly Values As New Dictionary(Of String, Object)
+        Private ReadOnly m_save As Action
+
+        Friend Sub New(save As Action)
+            m_save = save
+        End Sub
+
+        ' A value read from the file: a number or True/False, else the text.
+        Friend Sub Load(key As String, text As String)
+            Dim d As Double, b As Boolean
+            If Double.TryParse(text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, d) Then
+                Values(key) = d
+            ElseIf Boolean.TryParse(text, b) Then
+                Values(key) = b
+            Else
+                Values(key) = text
+            End If
+        End Sub
 
         ''' <summary>The stored value, else the default.</summary>
         Public Function [Get](key As String, defaultValue As Object) As Object
             Dim v As Object = Nothing
-            Return If(m_values.TryGetValue(key, v), v, defaultValue)
+            Return If(Values.TryGetValue(key, v), v, defaultValue)
         End Function
 
+        ''' <summary>Stores the value and writes the settings file.</summary>
         Public Sub [Set](key As String, value As Object)
-            m_values(key) = value
+            Values(key) = value
+            m_save()
         End Sub
     End Class
 
