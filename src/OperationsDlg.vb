@@ -34,8 +34,7 @@ Public Class OperationsDlg
 
     Private ReadOnly Property ActiveOperation() As McOpClass
         Get
-            ' An index outside the list, for example a stale setting, shows a message and yields
-            ' Nothing.
+            ' An index outside the list shows a message and yields Nothing.
             If ops IsNot Nothing AndAlso actIndex >= 0 AndAlso actIndex < ops.Count Then
                 Return CType(ops(actIndex), McOpClass)
             End If
@@ -111,7 +110,11 @@ Public Class OperationsDlg
         mOptions.ScaleValue = MySettings.Get("OperationsScaleValue", 1)
         mOptions.Value = MySettings.Get("OperationsValue", 0)
 
-        AddOperationsButtons(CreateOperationsList)
+        CreateOperationsList()
+        ' A saved index outside the list, for example from a longer list, falls back to the first
+        ' operation.
+        If actIndex < 0 OrElse actIndex >= ops.Count Then actIndex = 0
+        AddOperationsButtons(ops)
 
         bInitialized = True
     End Sub

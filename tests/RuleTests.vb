@@ -66,4 +66,12 @@ Public Class RuleTests
         Assert.Equal(7.0, dlg.fpDecimals.Value)
     End Sub
 
+    <Fact()> _
+    Public Sub FirstOpen_TakesTheFirstOperationForASavedIndexOutsideTheList()
+        Settings.Set("OperationsIndex", 21)
+        Dim dlg As QuavoFen.Addins.Operations.OperationsDlg = OpenPanel()
+        Assert.True(CType(dlg.ItemContainerOpButtons.SubItems(0).SubItems(0), DevComponents.DotNetBar.ButtonItem).Checked)
+        Assert.Equal("Image1 + Image2", Find("LabelItemOperation").Text)
+    End Sub
+
 End Class
