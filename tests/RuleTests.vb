@@ -1,6 +1,6 @@
 Imports Xunit
 
-''' <summary>The rules the jobs rest on: enabling per operator type, where the number goes, restoring.</summary>
+''' <summary>The rules behind what a user does: enabling per operator type, where the number goes, restoring.</summary>
 Public Class RuleTests
 
     Public Sub New()

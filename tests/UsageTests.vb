@@ -5,8 +5,8 @@ Imports QuavoFen.Controls.Common.Vb
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-''' <summary>One test a job, run through the ribbon as the host shows it.</summary>
-Public Class JobTests
+''' <summary>One test for each thing a user does, run through the ribbon as the host shows it.</summary>
+Public Class UsageTests
 
     Public Sub New()
         Reset()
